@@ -182,7 +182,7 @@ Namespace ASP
             span.TemplateControl = Me
             span.ID = "Span3"
             CType(span, IAttributeAccessor).SetAttribute("class", "UserName")
-            CType(span, IAttributeAccessor).SetAttribute("style", "cursor: default; margin-left: 10px;" & vbCrLf & "                                        padding-right: 25px; cursor: default;")
+            CType(span, IAttributeAccessor).SetAttribute("style", "cursor: default; margin-left: 10px;" & vbCrLf & "                                        padding-right: 25px;")
             Dim parser As IParserAccessor = span
             parser.AddParsedSubObject(New LiteralControl("Feed Back Form"))
             Return span

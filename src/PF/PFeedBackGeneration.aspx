@@ -65,7 +65,7 @@
                                 
                                 <td style="width: 10%; text-align: right" >
                                     <span id="Span3" runat="server" class="UserName" style="cursor: default; margin-left: 10px;
-                                        padding-right: 25px; cursor: default;">Feed Back Form</span>
+                                        padding-right: 25px;">Feed Back Form</span>
                                 </td>
                                 <td style="width: 20%; text-align: left;">
                                     <asp:DropDownList runat="server" ID="ddlforms" TabIndex="5" Style="width: 100%"  CssClass="Mandatory">
