@@ -1,0 +1,6 @@
+Namespace Cylaza.Mediware.CAS.Core
+
+    Public Class EmployeeBL
+    End Class
+
+End Namespace
