@@ -18,11 +18,10 @@ Partial Class PF_PFeedBackGeneration
         If IsPostBack = False Then
             gen.CheckSession()
             hdnMode.Value = ""
+            loadFormName()
 
+            fillEmployee()
         End If
-        loadFormName()
-
-        fillEmployee()
         gen.CheckSession()
     End Sub
     Private Sub RunScript(ByVal Script As String, Optional ByVal addScriptTag As Boolean = False)
@@ -135,7 +134,9 @@ Partial Class PF_PFeedBackGeneration
             ds.Tables.Add(dt_j)
             Return ds.GetXml
         Catch ex As Exception
-            Return Nothing
+            Dim clsFunc As New GenFunction
+            clsFunc.AddToLogFile("Method : " & System.Reflection.MethodInfo.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
+            Throw
         End Try
     End Function
 End Class
