@@ -75,7 +75,6 @@ Partial Class PF_PFeedBackGeneration
         Dim PtNo() As String
         Dim ipno() As String
         Dim i As Integer
-        Dim msg As String
         Dim gen As New GenFunction
         PtNo = sPtNo.Split("*"c)
         ipno = sIpNo.Split("*"c)
@@ -94,8 +93,7 @@ Partial Class PF_PFeedBackGeneration
             End If
             flow.InsertFeedBack(lfb)
         Next
-        msg = "success"
-        Return msg
+        Return "success"
     End Function
 
     <WebMethod()> _
