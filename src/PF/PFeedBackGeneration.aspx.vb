@@ -70,7 +70,7 @@ Partial Class PF_PFeedBackGeneration
     <WebMethod()> _
     Public Shared Function GenerateFeedBack(ByVal sPtNo As String, ByVal sIpNo As String, ByVal sFormSlNo As String, ByVal sEmpNo As String, ByVal sType As String, ByVal sAdmtDate As String) As String
         Dim lfb As New PFeedBackDto
-        Dim flow As New PatientFeedBackBLL
+        Dim pfBll As New PatientFeedBackBLL
         Dim AdmtDate() As String
         Dim PtNo() As String
         Dim ipno() As String
@@ -91,7 +91,7 @@ Partial Class PF_PFeedBackGeneration
                 lfb.IPNo = ""
                 lfb.FeedBackType = "O"
             End If
-            flow.InsertFeedBack(lfb)
+            pfBll.InsertFeedBack(lfb)
         Next
         Return "success"
     End Function
